@@ -4,6 +4,11 @@ Partial Public Class Con_L
     Public mych As Integer
     Public memtxt As String
     Public mycmd As String
+    ' Level being edited (1 site, 2 investigation, 3 parameter), the binding position that
+    ' Lascia_pan and the cancel buttons restore, and the argument passed to the save handlers.
+    Public myliv As Integer
+    Public myind As Integer
+    Public myarg As System.EventArgs
 
     ''' <summary>
     ''' inuller is 1 only while a handler clears and refocuses a field, so Leave and Enter events

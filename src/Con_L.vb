@@ -16,7 +16,7 @@ Partial Public Class Con_L
     Friend WithEvents umis As System.Windows.Forms.Label
 
     '-------------------------------------------------------------------------------
-    Private Sub Con_L_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Con_L_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         myPL = "L"
         Panel9.Visible = False
         ' OpenDB runs before the caricaCB* loaders and set_siti; the lists are filled from the
@@ -42,7 +42,7 @@ Partial Public Class Con_L
 
     End Sub
 
-    Private Sub Con_L_FormClosing(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Con_L_FormClosing(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosing
         ' inuller = 1 means the form is inside its own programmatic update, so only a real user
         ' edit (mych = 1) reaches Lascia_pan.
         If inuller = 0 And mych = 1 Then

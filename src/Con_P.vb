@@ -49,7 +49,7 @@ Partial Public Class Con_P
     Friend WithEvents TSB_anu4 As ToolStripButton
     Friend WithEvents umis As Label
 
-    Private Sub Con_P_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Con_P_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         myPL = "P"
         Panel9.Visible = False
         Me.Height = 545
@@ -74,7 +74,7 @@ Partial Public Class Con_P
         inuller = 0
     End Sub
 
-    Private Sub Con_p_FormClosing(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Con_p_FormClosing(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosing
         ' Offer to keep pending edits only if changes exist and no list or record update is in
         ' progress.
         If inuller = 0 And mych = 1 Then

@@ -56,9 +56,45 @@ Module ModuleDB
     ''' </summary>
     Public nreca As Integer
     Public myuni As Integer
+    ''' <summary>
+    ''' Record count handed to the carica_lista_* routines, which take it ByVal.
+    ''' </summary>
+    Public Pnrec As Integer
+    ''' <summary>
+    ''' Next site key, set by carica_pkey_spu and controlla_maxid.
+    ''' </summary>
+    Public myid As Integer
+    ''' <summary>
+    ''' The comune surveyed, set on the main form: province and comune codes, and their names.
+    ''' </summary>
+    Public mypro, mycom, mytpro, mytcom As String
+    ''' <summary>
+    ''' sepsys is the current culture's decimal separator; sepc is the other one, which toval
+    ''' turns into sepsys.
+    ''' </summary>
+    Public sepc, sepsys As String
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     'Funzioni
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+    Public Sub OpenDB()
+        myobjconn = New OleDb.OleDbConnection(myconn)
+    End Sub
+    ''' <summary>
+    ''' Runs a query on myobjconn, opening it when closed, and leaves the reader in myobjreader.
+    ''' The previous reader is closed first. False when the query fails.
+    ''' </summary>
+    Public Function seleDB(ByVal mysql As String) As Boolean
+        Try
+            If myobjreader IsNot Nothing AndAlso Not myobjreader.IsClosed Then myobjreader.Close()
+            If myobjconn.State <> ConnectionState.Open Then myobjconn.Open()
+            mycmd1.Connection = myobjconn
+            mycmd1.CommandText = mysql
+            myobjreader = mycmd1.ExecuteReader()
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
     Public Sub set_siti()
         ' Loads every site of the current kind into ds_siti and binds the site fields of Con_P or
         ' Con_L to it. Existing bindings are cleared first, because adding a second binding to the
