@@ -188,6 +188,9 @@ Partial Public Class Con_L
             CBtipPar.DisplayMember = "id_par"
             myrecpos = CBtipPar.FindStringExact(Trim(tipo_par.Text))
             CBtipPar.DisplayMember = "descr_par"
+            ' Cleared first, under inuller, so that the selection below is a change and its
+            ' handler builds the parameter id and opens the fields.
+            inuller = 1 : CBtipPar.SelectedIndex = -1 : inuller = 0
             CBtipPar.SelectedIndex = myrecpos
         End If
 

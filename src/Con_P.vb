@@ -268,6 +268,9 @@ Partial Public Class Con_P
 
             CBtipPar.DisplayMember = "descr_par"
             ' If no code matches, indCB stays -1 and the selection is cleared.
+            ' Cleared first, under inuller, so that the selection below is a change and its
+            ' handler builds the parameter id and opens the fields.
+            inuller = 1 : CBtipPar.SelectedIndex = -1 : inuller = 0
             CBtipPar.SelectedIndex = indCB
 
         End If

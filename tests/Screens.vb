@@ -36,6 +36,28 @@ Public Module Screens
         End Using
     End Function
 
+    ''' <summary>
+    ''' A point site with an investigation (S/SC), a lithology parameter, a curve parameter with
+    ''' two curves, and a linear site with an investigation and a parameter.
+    ''' </summary>
+    Public Sub SeedSurvey()
+        Exec("INSERT INTO Sito_Puntuale VALUES (1, '037', '006', '037006P1', 'Via Roma 1', 686000.5, 4929000, 'GPS', 'palina', 45.5, 'CTR', '2024-03-01 00:00:00', 'nota sito');" &
+             "INSERT INTO Indagini_Puntuali VALUES (1, 1, 'S', 'SC', '037006P1SC1', 'EXT1', 'archivio', 'nota ind', 0, 30, 30, 45.5, 15.5, '2024-03-02 00:00:00', '12', 'rel.pdf');" &
+             "INSERT INTO Parametri_Puntuali VALUES (1, 1, 'L', '037006P1SC1L1', 0, 5, 5, 45.5, 40.5, 'A', 'M', NULL, 'nota par', '2024-03-03 00:00:00');" &
+             "INSERT INTO Parametri_Puntuali VALUES (1, 2, 'G', '037006P1SC1G2', 5, 10, 5, 40.5, 35.5, '1.5', 'A', 'tab1', NULL, NULL);" &
+             "INSERT INTO Curve VALUES (1, 2, 'secca', '0.1', '0.9'), (2, 2, 'satura', '1', '0.5');" &
+             "INSERT INTO Sito_Lineare VALUES (1, '037', '006', '037006L1', 686000, 4929000, 686100, 4929100, 'GPS', 'picchetti', 45, 46, '2024-03-01 00:00:00', 'nota linea');" &
+             "INSERT INTO Indagini_Lineari VALUES (1, 1, 'GL', 'SR', '037006L1SR1', 'EXTL', 'archivio l', 'nota indl', '2024-03-02 00:00:00', '3', 'doc.pdf');" &
+             "INSERT INTO Parametri_Lineari VALUES (1, 1, 'VP', '037006L1SR1VP1', 0, 10, 10, 45, 35, '1500', 'A', 'nota parl', '2024-03-03 00:00:00')")
+    End Sub
+
+    ''' <summary>Picks the entry of a list or combo that shows text, as a user's click does.</summary>
+    Public Sub Pick(ByVal list As ListControl, ByVal text As String)
+        Dim i As Integer = If(TypeOf list Is ComboBox, DirectCast(list, ComboBox).FindStringExact(text), DirectCast(list, ListBox).FindStringExact(text))
+        Assert.True(i >= 0, text & " is not in " & list.Name)
+        list.SelectedIndex = i
+    End Sub
+
     ''' <summary>main after its Load, with the comune filled in as a user would.</summary>
     Public Function StartMain() As main
         FreshDatabase()
