@@ -68,25 +68,45 @@ Public Module Screens
         Return m
     End Function
 
+    ' The answer the next dialogs get while Answering runs: OK (True), Cancel (False), or a file
+    ' name for a file dialog; dialogs shown at any other time are unexpected.
+    Private answer As Object
+    Private said As List(Of String)
+    Private unexpected As New List(Of String)
+    Private answered As New List(Of Form)
+
     ''' <summary>
-    ''' Clicks a button of main and runs work on the screen it opens modally, then closes it.
+    ''' Clicks a button of main and runs work on the screen it opens modally, then closes it. A
+    ''' dialog that work does not expect is cancelled and fails the test.
     ''' </summary>
     Public Sub OpenScreen(ByVal button As Button, ByVal work As Action(Of Form))
         Dim failure As Exception = Nothing
+        Dim started As Boolean = False
+        Dim screen As Form = Nothing
+        unexpected = New List(Of String)
+        ' Mono does not fire a timer again while its own Tick runs: dialogs get a timer of their own.
+        Dim dialogs As New Timer With {.Interval = 50}
+        AddHandler dialogs.Tick, Sub() If started Then AnswerDialogs({button.FindForm(), screen})
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                               If f Is Nothing Then Return
-                               t.Stop()
+                               If started Then Return
+                               screen = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                               If screen Is Nothing Then Return
+                               started = True
+                               dialogs.Start()
                                Try
-                                   work(f)
+                                   work(screen)
                                Catch ex As Exception
                                    failure = ex
                                End Try
+                               answer = False
                                Try
-                                   f.Close()
+                                   screen.Close()
                                Finally
-                                   If f.Visible Then f.Dispose()
+                                   If screen.Visible Then screen.Dispose()
+                                   t.Stop()
+                                   dialogs.Dispose()
+                                   answer = Nothing
                                End Try
                            End Sub
         t.Start()
@@ -94,32 +114,59 @@ Public Module Screens
         t.Dispose()
         button.FindForm().Close()
         If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
+        Assert.Empty(unexpected)
+    End Sub
+
+    Private Sub AnswerDialogs(ByVal skip As IEnumerable(Of Form))
+        For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+            If skip.Contains(f) OrElse answered.Contains(f) OrElse Not f.Visible OrElse Not f.Modal Then Continue For
+            answered.Add(f)
+            Dim buttons = AllControls(f).OfType(Of Button)().ToList()
+            Dim name = AllControls(f).OfType(Of ComboBox)().FirstOrDefault(Function(x) x.DropDownStyle = ComboBoxStyle.DropDown)
+            If TypeOf answer Is String AndAlso name IsNot Nothing Then
+                ' As a user does, wait for the dialog to finish listing the folder: Mono's dialog
+                ' deadlocks when it closes while it still draws the files' icons.
+                Dim ready = Date.Now.AddSeconds(1)
+                While Date.Now < ready
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                End While
+                name.Text = CStr(answer)
+                buttons.First(Function(x) x.Text.Replace("&", "") = "Open").PerformClick()
+                Continue For
+            End If
+            Dim msg = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim text = If(msg Is Nothing, f.Text, CStr(msg.GetValue(f)))
+            If answer Is Nothing Then unexpected.Add(text) Else said.Add(text)
+            Dim ok = TypeOf answer Is Boolean AndAlso CBool(answer)
+            Dim b = buttons.FirstOrDefault(Function(x) x.Text = If(ok, "OK", "Cancel"))
+            If b Is Nothing Then b = buttons.First()
+            b.PerformClick()
+        Next
     End Sub
 
     ''' <summary>
-    ''' Answers the message boxes that action shows, with OK or Cancel, and returns their texts.
+    ''' Runs action answering the dialogs it shows with reply (OK, Cancel or a file name), and
+    ''' returns the texts of the message boxes.
     ''' </summary>
-    Public Function Answering(ByVal ok As Boolean, ByVal action As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim owner = Application.OpenForms.Cast(Of Form)().ToList()
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If owner.Contains(f) OrElse Not f.Visible Then Continue For
-                                   Dim msg = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                   texts.Add(If(msg Is Nothing, f.Text, CStr(msg.GetValue(f))))
-                                   Dim b = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(x) x.Text = If(ok, "OK", "Cancel"))
-                                   If b Is Nothing Then b = AllControls(f).OfType(Of Button)().First()
-                                   b.PerformClick()
-                               Next
-                           End Sub
-        t.Start()
+    Public Function Answering(ByVal reply As Object, ByVal action As Action) As List(Of String)
+        said = New List(Of String)
+        answer = reply
+        ' Outside a screen no timer of OpenScreen runs: this one answers instead.
+        Dim t As Timer = Nothing
+        If Application.OpenForms.Cast(Of Form)().All(Function(x) Not x.Modal) Then
+            Dim skip = Application.OpenForms.Cast(Of Form)().ToList()
+            t = New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub() AnswerDialogs(skip)
+            t.Start()
+        End If
         Try
             action()
         Finally
-            t.Dispose()
+            answer = Nothing
+            If t IsNot Nothing Then t.Dispose()
         End Try
-        Return texts
+        Return said
     End Function
 
     Private Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
@@ -129,8 +176,10 @@ Public Module Screens
     ''' <summary>Types text into a field as a user would: focus, text, then focus leaves it.</summary>
     Public Sub Type(ByVal field As Control, ByVal text As String, ByVal nextField As Control)
         field.Focus()
+        Application.DoEvents()
         field.Text = text
         nextField.Focus()
+        Application.DoEvents()
     End Sub
 
 End Module
