@@ -213,7 +213,7 @@ Partial Public Class Con_L
                     ' The command builder generates the DELETE/INSERT/UPDATE commands that
                     ' da_para.Update needs for the removed row.
                     cmdB_para = New OleDbCommandBuilder(da_para)
-                    da_para.Update(ds_curv, "Parametri_lineari")
+                    da_para.Update(ds_para, "Parametri_lineari")
                     set_tsb(2)
                 End While
                 bs_inda.RemoveCurrent()
