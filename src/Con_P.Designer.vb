@@ -156,13 +156,13 @@ Partial Class Con_P
         Me.Label38 = New System.Windows.Forms.Label()
         Me.pkey_curve = New System.Windows.Forms.TextBox()
         Me.Label39 = New System.Windows.Forms.Label()
-        Me.varx = New System.Windows.Forms.TextBox()
-        Me.Label40 = New System.Windows.Forms.Label()
         Me.Cpkey_parpu = New System.Windows.Forms.TextBox()
-        Me.Label41 = New System.Windows.Forms.Label()
-        Me.vary = New System.Windows.Forms.TextBox()
-        Me.Label42 = New System.Windows.Forms.Label()
+        Me.Label40 = New System.Windows.Forms.Label()
         Me.cond_curve = New System.Windows.Forms.TextBox()
+        Me.Label41 = New System.Windows.Forms.Label()
+        Me.varx = New System.Windows.Forms.TextBox()
+        Me.Label42 = New System.Windows.Forms.Label()
+        Me.vary = New System.Windows.Forms.TextBox()
         Me.ToolStrip1.SuspendLayout()
         Me.SS_p.SuspendLayout()
         Me.Panel1.SuspendLayout()
@@ -1089,7 +1089,7 @@ Partial Class Con_P
         Me.Panel6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel6.Location = New System.Drawing.Point(110, 520)
         Me.Panel6.Name = "Panel6"
-        Me.Panel6.Size = New System.Drawing.Size(500, 87)
+        Me.Panel6.Size = New System.Drawing.Size(700, 62)
         '
         'Label38
         '
@@ -1111,57 +1111,57 @@ Partial Class Con_P
         Me.Label39.Location = New System.Drawing.Point(165, 11)
         Me.Label39.Name = "Label39"
         Me.Label39.Size = New System.Drawing.Size(95, 13)
-        Me.Label39.Text = "Variabile X"
-        '
-        'varx
-        '
-        Me.varx.Location = New System.Drawing.Point(265, 8)
-        Me.varx.Name = "varx"
-        Me.varx.Size = New System.Drawing.Size(100, 20)
-        Me.varx.TabIndex = 62
-        '
-        'Label40
-        '
-        Me.Label40.Location = New System.Drawing.Point(5, 36)
-        Me.Label40.Name = "Label40"
-        Me.Label40.Size = New System.Drawing.Size(95, 13)
-        Me.Label40.Text = "Chiave parametro"
+        Me.Label39.Text = "Chiave parametro"
         '
         'Cpkey_parpu
         '
-        Me.Cpkey_parpu.Location = New System.Drawing.Point(100, 33)
+        Me.Cpkey_parpu.Location = New System.Drawing.Point(265, 8)
         Me.Cpkey_parpu.Name = "Cpkey_parpu"
         Me.Cpkey_parpu.Size = New System.Drawing.Size(60, 20)
-        Me.Cpkey_parpu.TabIndex = 63
+        Me.Cpkey_parpu.TabIndex = 62
         Me.Cpkey_parpu.ReadOnly = True
         '
-        'Label41
+        'Label40
         '
-        Me.Label41.Location = New System.Drawing.Point(165, 36)
-        Me.Label41.Name = "Label41"
-        Me.Label41.Size = New System.Drawing.Size(95, 13)
-        Me.Label41.Text = "Variabile Y"
-        '
-        'vary
-        '
-        Me.vary.Location = New System.Drawing.Point(265, 33)
-        Me.vary.Name = "vary"
-        Me.vary.Size = New System.Drawing.Size(100, 20)
-        Me.vary.TabIndex = 64
-        '
-        'Label42
-        '
-        Me.Label42.Location = New System.Drawing.Point(5, 61)
-        Me.Label42.Name = "Label42"
-        Me.Label42.Size = New System.Drawing.Size(95, 13)
-        Me.Label42.Text = "Condizione"
+        Me.Label40.Location = New System.Drawing.Point(330, 11)
+        Me.Label40.Name = "Label40"
+        Me.Label40.Size = New System.Drawing.Size(70, 13)
+        Me.Label40.Text = "Condizione"
         '
         'cond_curve
         '
-        Me.cond_curve.Location = New System.Drawing.Point(100, 58)
+        Me.cond_curve.Location = New System.Drawing.Point(405, 8)
         Me.cond_curve.Name = "cond_curve"
         Me.cond_curve.Size = New System.Drawing.Size(185, 20)
-        Me.cond_curve.TabIndex = 65
+        Me.cond_curve.TabIndex = 63
+        '
+        'Label41
+        '
+        Me.Label41.Location = New System.Drawing.Point(5, 36)
+        Me.Label41.Name = "Label41"
+        Me.Label41.Size = New System.Drawing.Size(95, 13)
+        Me.Label41.Text = "Variabile X"
+        '
+        'varx
+        '
+        Me.varx.Location = New System.Drawing.Point(100, 33)
+        Me.varx.Name = "varx"
+        Me.varx.Size = New System.Drawing.Size(100, 20)
+        Me.varx.TabIndex = 64
+        '
+        'Label42
+        '
+        Me.Label42.Location = New System.Drawing.Point(205, 36)
+        Me.Label42.Name = "Label42"
+        Me.Label42.Size = New System.Drawing.Size(95, 13)
+        Me.Label42.Text = "Variabile Y"
+        '
+        'vary
+        '
+        Me.vary.Location = New System.Drawing.Point(305, 33)
+        Me.vary.Name = "vary"
+        Me.vary.Size = New System.Drawing.Size(100, 20)
+        Me.vary.TabIndex = 65
         Me.Panel1.Controls.Add(Me.Label60)
         Me.Panel1.Controls.Add(Me.pkey_spu)
         Me.Panel1.Controls.Add(Me.Label61)
@@ -1269,13 +1269,13 @@ Partial Class Con_P
         Me.Panel6.Controls.Add(Me.Label38)
         Me.Panel6.Controls.Add(Me.pkey_curve)
         Me.Panel6.Controls.Add(Me.Label39)
-        Me.Panel6.Controls.Add(Me.varx)
-        Me.Panel6.Controls.Add(Me.Label40)
         Me.Panel6.Controls.Add(Me.Cpkey_parpu)
-        Me.Panel6.Controls.Add(Me.Label41)
-        Me.Panel6.Controls.Add(Me.vary)
-        Me.Panel6.Controls.Add(Me.Label42)
+        Me.Panel6.Controls.Add(Me.Label40)
         Me.Panel6.Controls.Add(Me.cond_curve)
+        Me.Panel6.Controls.Add(Me.Label41)
+        Me.Panel6.Controls.Add(Me.varx)
+        Me.Panel6.Controls.Add(Me.Label42)
+        Me.Panel6.Controls.Add(Me.vary)
         '
         'Con_P
         '

@@ -267,10 +267,10 @@ Partial Public Class Con_P
             indCB = CBtipPar.FindStringExact((Trim(tipo_par.Text)))
 
             CBtipPar.DisplayMember = "descr_par"
-            ' If no code matches, indCB stays -1 and the selection is cleared.
             ' Cleared first, under inuller, so that the selection below is a change and its
             ' handler builds the parameter id and opens the fields.
             inuller = 1 : CBtipPar.SelectedIndex = -1 : inuller = 0
+            ' If no code matches, indCB stays -1 and the selection is cleared.
             CBtipPar.SelectedIndex = indCB
 
         End If
