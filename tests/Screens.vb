@@ -19,12 +19,7 @@ Public Module Screens
     End Sub
 
     Public Sub Exec(ByVal sql As String)
-        Using c As New SqliteConnection("Data Source=" & DbPath & ";Journal Mode=WAL")
-            c.Open()
-            Using cmd As New SqliteCommand(sql, c)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        Scalar(sql)
     End Sub
 
     Public Function Scalar(ByVal sql As String) As Object
