@@ -399,10 +399,12 @@ Public Class stampa_pdf
         Dim objwrit As PdfWriter
         ' Always the same file in the startup folder, overwritten on every print.
         Dim strfilepdf As String = Path.Combine(mypath, "mypdf.pdf")
+        Dim filepdf As FileStream
         Try
             ' FileMode.Create fails while a viewer still holds the previous file open. The message
             ' asks the user to close it, and nothing is printed.
-            objwrit = PdfWriter.GetInstance(doc, New FileStream(strfilepdf, FileMode.Create))
+            filepdf = New FileStream(strfilepdf, FileMode.Create)
+            objwrit = PdfWriter.GetInstance(doc, filepdf)
         Catch ex As Exception
             MsgBox("Chiudere la finestra di stampa prima di produrre una nuova")
             Exit Sub
@@ -518,6 +520,8 @@ Public Class stampa_pdf
         cb.EndText()
         ' Chiudo il documento
         doc.Close()
+        ' The PDF library leaves its file open when the document is closed.
+        filepdf.Close()
         ' Opens the file with whatever application the system associates with .pdf.
         System.Diagnostics.Process.Start(strfilepdf)
 
@@ -535,8 +539,10 @@ Public Class stampa_pdf
         'Creazione del documento
         Dim objwrit As PdfWriter
         Dim strfilepdf As String = Path.Combine(mypath, "mypdf.pdf")
+        Dim filepdf As FileStream
         Try
-            objwrit = PdfWriter.GetInstance(doc, New FileStream(strfilepdf, FileMode.Create))
+            filepdf = New FileStream(strfilepdf, FileMode.Create)
+            objwrit = PdfWriter.GetInstance(doc, filepdf)
         Catch ex As Exception
             MsgBox("Chiudere la finestra di stampa prima di produrre una nuova")
             Exit Sub
@@ -586,7 +592,7 @@ Public Class stampa_pdf
                 End If
             End Try
 
-            Dim mydt As Integer
+            Dim mydt As Integer = 0
             If dset.Tables("Indagini_Puntuali").Rows.Count = 0 Then
             Else
 
@@ -691,6 +697,8 @@ Public Class stampa_pdf
         End While
         cb.EndText()
         doc.Close()
+        ' The PDF library leaves its file open when the document is closed.
+        filepdf.Close()
         System.Diagnostics.Process.Start(strfilepdf)
 
     End Sub
@@ -708,8 +716,10 @@ Public Class stampa_pdf
         'Creazione del documento
         Dim objwrit As PdfWriter
         Dim strfilepdf As String = Path.Combine(mypath, "mypdf.pdf")
+        Dim filepdf As FileStream
         Try
-            objwrit = PdfWriter.GetInstance(doc, New FileStream(strfilepdf, FileMode.Create))
+            filepdf = New FileStream(strfilepdf, FileMode.Create)
+            objwrit = PdfWriter.GetInstance(doc, filepdf)
         Catch ex As Exception
             MsgBox("Chiudere la finestra di stampa prima di produrre una nuova")
             Exit Sub
@@ -823,6 +833,8 @@ Public Class stampa_pdf
         cb.EndText()
         ' Chiudo il documento
         doc.Close()
+        ' The PDF library leaves its file open when the document is closed.
+        filepdf.Close()
         System.Diagnostics.Process.Start(strfilepdf)
 
     End Sub
@@ -839,8 +851,10 @@ Public Class stampa_pdf
         'Creazione del documento
         Dim objwrit As PdfWriter
         Dim strfilepdf As String = Path.Combine(mypath, "mypdf.pdf")
+        Dim filepdf As FileStream
         Try
-            objwrit = PdfWriter.GetInstance(doc, New FileStream(strfilepdf, FileMode.Create))
+            filepdf = New FileStream(strfilepdf, FileMode.Create)
+            objwrit = PdfWriter.GetInstance(doc, filepdf)
         Catch ex As Exception
             MsgBox("Chiudere la finestra di stampa prima di produrre una nuova")
             Exit Sub
@@ -889,7 +903,7 @@ Public Class stampa_pdf
                 End If
             End Try
 
-            Dim mydt As Integer
+            Dim mydt As Integer = 0
             If dset.Tables("Indagini_lineari").Rows.Count = 0 Then
             Else
 
@@ -989,6 +1003,8 @@ Public Class stampa_pdf
         End While
         cb.EndText()
         doc.Close()
+        ' The PDF library leaves its file open when the document is closed.
+        filepdf.Close()
         System.Diagnostics.Process.Start(strfilepdf)
 
     End Sub
@@ -1004,8 +1020,10 @@ Public Class stampa_pdf
         'Creazione del documento
         Dim objwrit As PdfWriter
         Dim strfilepdf As String = Path.Combine(mypath, "mypdf.pdf")
+        Dim filepdf As FileStream
         Try
-            objwrit = PdfWriter.GetInstance(doc, New FileStream(strfilepdf, FileMode.Create))
+            filepdf = New FileStream(strfilepdf, FileMode.Create)
+            objwrit = PdfWriter.GetInstance(doc, filepdf)
         Catch ex As Exception
             MsgBox("Chiudere la finestra di stampa prima di produrre una nuova")
             Exit Sub
@@ -1143,6 +1161,8 @@ Public Class stampa_pdf
 
         cb.EndText()
         doc.Close()
+        ' The PDF library leaves its file open when the document is closed.
+        filepdf.Close()
         System.Diagnostics.Process.Start(strfilepdf)
 
     End Sub

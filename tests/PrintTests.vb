@@ -23,8 +23,8 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
-    ''' Chooses a print, clicks Crea PDF and returns the text drawn on each page of the PDF. The
-    ''' viewer that the print then starts cannot be opened under Mono.
+    ''' Chooses a print, clicks Crea PDF and returns the text drawn on each page of the PDF; the
+    ''' print screen stays open for the next print.
     ''' </summary>
     Private Function Print(ByVal choose As Action(Of stampa_pdf), Optional ByVal more As String = Nothing) As List(Of String)
         Dim m = StartMain()
@@ -34,8 +34,13 @@ Public Class PrintTests
                                   Dim s = DirectCast(f, stampa_pdf)
                                   choose(s)
                                   Assert.True(s.Button1.Enabled)
-                                  Assert.Throws(Of ComponentModel.Win32Exception)(Sub() s.Button1.PerformClick())
+                                  s.Button1.PerformClick()
+                                  Assert.True(s.Visible)
                               End Sub)
+        Return ReadPdf()
+    End Function
+
+    Private Function ReadPdf() As List(Of String)
         Dim reader As New PdfReader(pdf)
         Dim pages As New List(Of String)
         For i = 1 To reader.NumberOfPages
@@ -77,23 +82,39 @@ Public Class PrintTests
     <Fact>
     Public Sub AllPointInvestigationsPrintEverySite()
         Dim pages = Print(Sub(s) s.rb4.Checked = True,
-                          "INSERT INTO Sito_Puntuale (pkey_spu, id_spu) VALUES (2, '037006P2');" &
+                          "INSERT INTO Sito_Puntuale (pkey_spu, id_spu) VALUES (2, '037006P2'), (3, '037006P3');" &
                           "INSERT INTO Indagini_Puntuali (pkey_spu, pkey_indpu, classe_ind, tipo_ind, id_indpu) VALUES (2, 2, 'S', 'SD', '037006P2SD2');" &
                           "INSERT INTO Parametri_Puntuali (pkey_indpu, pkey_parpu, tipo_parpu, id_parpu, valore) VALUES (2, 3, 'VS', '037006P2SD2VS3', '300')")
-        Assert.Equal(2, pages.Count)
+        Assert.Equal(3, pages.Count)
         Assert.Contains("(037006P1SC1G2)", pages(0))
         Assert.Contains("(037006P2SD2VS3)", pages(1))
         Assert.Contains("(Pagina  2)", pages(1))
+        Assert.Contains("(037006P3)", pages(2))
     End Sub
 
     <Fact>
     Public Sub AllLinearInvestigationsPrintEverySite()
         Dim pages = Print(Sub(s) s.rb5.Checked = True,
-                          "INSERT INTO Sito_Lineare (pkey_sln, id_sln) VALUES (2, '037006L2');" &
+                          "INSERT INTO Sito_Lineare (pkey_sln, id_sln) VALUES (2, '037006L2'), (3, '037006L3');" &
                           "INSERT INTO Indagini_Lineari (pkey_sln, pkey_indln, classe_ind, tipo_ind, id_indln) VALUES (2, 2, 'GL', 'SR', '037006L2SR2')")
-        Assert.Equal(2, pages.Count)
+        Assert.Equal(3, pages.Count)
         Assert.Contains("(037006L1SR1VP1)", pages(0))
         Assert.Contains("(037006L2SR2)", pages(1))
+        Assert.Contains("(037006L3)", pages(2))
+    End Sub
+
+    <Fact>
+    Public Sub ASecondPrintFollowsTheFirst()
+        Dim m = StartMain()
+        SeedSurvey()
+        OpenScreen(m.Bstampe, Sub(f)
+                                  Dim s = DirectCast(f, stampa_pdf)
+                                  s.rb1.Checked = True
+                                  s.Button1.PerformClick()
+                                  s.rb3.Checked = True
+                                  s.Button1.PerformClick()
+                              End Sub)
+        Assert.Contains("(037006L1SR1)", ReadPdf().Single())
     End Sub
 
     <Fact>

@@ -96,9 +96,14 @@ Public Module Screens
                                End Try
                                answer = False
                                Try
-                                   screen.Close()
+                                   If screen.Visible Then screen.Close()
                                Finally
-                                   If screen.Visible Then screen.Dispose()
+                                   ' A screen that refuses to close fails its test; disposing it
+                                   ' only ends its modal loop so that the run goes on.
+                                   If screen.Visible Then
+                                       If failure Is Nothing Then failure = New Exception(screen.Name & " refused Close()")
+                                       screen.Dispose()
+                                   End If
                                    t.Stop()
                                    dialogs.Dispose()
                                    answer = Nothing

@@ -33,4 +33,19 @@ Public Class StartTests
         Assert.Equal("1" & sepsys & "2" & sepc & "3", toval("1" & sepc & "2" & sepc & "3"))
     End Sub
 
+    <Fact>
+    Public Sub SiteScreensCloseWhileOptionalNumbersAreEmpty()
+        For Each screen In {"Bpuntuali", "Blineari"}
+            Dim m = StartMain()
+            SeedSurvey()
+            Exec("UPDATE Parametri_Puntuali SET quota_slm_top = NULL, quota_slm_bot = NULL; UPDATE Parametri_Lineari SET quota_slm_top = NULL, quota_slm_bot = NULL")
+            Dim shown As Form = Nothing
+            OpenScreen(DirectCast(m.Controls(screen), Button), Sub(f)
+                                                                  shown = f
+                                                                  f.Close()
+                                                              End Sub)
+            Assert.False(shown.Visible)
+        Next
+    End Sub
+
 End Class
