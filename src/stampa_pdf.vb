@@ -561,8 +561,8 @@ Public Class stampa_pdf
         cmd = New OleDb.OleDbCommand(mycom10, myobjconn)
         myor_s = cmd.ExecuteReader
 
-        ' For each site, f_val 0..12 is refilled. The investigation slots keep their old values
-        ' until the next investigation is read.
+        ' For each site, f_val 0..12 is refilled. The investigation slots 13..27 are refilled by
+        ' each investigation read, and cleared for a site without investigations.
         While myor_s.Read
 
             For i As Integer = 0 To 12
@@ -688,9 +688,12 @@ Public Class stampa_pdf
                 Next
 
             End If
-            ' A site without investigations gets one page with its own header. The investigation
-            ' slots hold whatever the previous site left there.
+            ' A site without investigations gets one page with its own header and empty
+            ' investigation slots.
             If mydt = 0 Then
+                For i As Integer = 13 To 27
+                    f_val(i) = ""
+                Next
                 page_ip(doc, cb)
             End If
             ' Chiudo il documento
@@ -997,6 +1000,9 @@ Public Class stampa_pdf
 
             End If
             If mydt = 0 Then
+                For i As Integer = 14 To 23
+                    f_val(i) = ""
+                Next
                 page_il(doc, cb)
             End If
             ' Chiudo il documento

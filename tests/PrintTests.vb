@@ -90,6 +90,7 @@ Public Class PrintTests
         Assert.Contains("(037006P2SD2VS3)", pages(1))
         Assert.Contains("(Pagina  2)", pages(1))
         Assert.Contains("(037006P3)", pages(2))
+        Assert.DoesNotContain("037006P2SD2", pages(2))
     End Sub
 
     <Fact>
@@ -101,6 +102,7 @@ Public Class PrintTests
         Assert.Contains("(037006L1SR1VP1)", pages(0))
         Assert.Contains("(037006L2SR2)", pages(1))
         Assert.Contains("(037006L3)", pages(2))
+        Assert.DoesNotContain("037006L2SR2", pages(2))
     End Sub
 
     <Fact>
