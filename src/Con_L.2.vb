@@ -538,6 +538,7 @@ Partial Public Class Con_L
             pprof_top.Text = ""
             pprof_top.Focus()
             inuller = 0
+            If mycmd = "S" Then mycmd = "noS"
         End If
 
 
@@ -591,6 +592,7 @@ Partial Public Class Con_L
             pprof_bot.Text = ""
             pprof_bot.Focus()
             inuller = 0
+            If mycmd = "S" Then mycmd = "noS"
         End If
 
     End Sub

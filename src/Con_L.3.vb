@@ -132,6 +132,7 @@ Partial Public Class Con_L
             pspessore.Text = ""
             pspessore.Focus()
             inuller = 0
+            If mycmd = "S" Then mycmd = "noS"
         End If
 
     End Sub

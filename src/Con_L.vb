@@ -152,7 +152,8 @@ Partial Public Class Con_L
             If myres = True Then TSB_save3_Click("", myarg)
         End If
         inuller = 1
-        myrecpos = bs_para.Position
+        ' Kept in myind for TSB_anu3 to return here after cancelling.
+        myind = bs_para.Position
         myliv = 3
         bs_para.AddNew()
         carica_pkey_parpu()

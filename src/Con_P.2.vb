@@ -308,11 +308,12 @@ Partial Public Class Con_P
             bs_para.EndEdit()
             cmdB_para = New OleDbCommandBuilder(da_para)
             Try
-                ' If Update throws, its message is shown and the lines after End Try run as they
-                ' do on success.
+                ' If Update throws, its message is shown and the edit stays pending, unsaved.
                 da_para.Update(ds_para, "Parametri_puntuali")
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
+                mycmd = ""
+                Exit Sub
             End Try
             set_parap_obj()
             set_tsb(2)

@@ -451,6 +451,9 @@ Partial Public Class Con_P
             prof_top.Text = ""
             prof_top.Focus()
             inuller = 0
+            If mycmd = "S" Then
+                mycmd = "noS"
+            End If
         End If
     End Sub
 
@@ -496,6 +499,9 @@ Partial Public Class Con_P
             prof_bot.Text = ""
             prof_bot.Focus()
             inuller = 0
+            If mycmd = "S" Then
+                mycmd = "noS"
+            End If
         End If
     End Sub
 
@@ -661,6 +667,9 @@ Partial Public Class Con_P
             pprof_top.Text = ""
             pprof_top.Focus()
             inuller = 0
+            If mycmd = "S" Then
+                mycmd = "noS"
+            End If
         End If
     End Sub
 
@@ -714,6 +723,9 @@ Partial Public Class Con_P
             pprof_bot.Text = ""
             pprof_bot.Focus()
             inuller = 0
+            If mycmd = "S" Then
+                mycmd = "noS"
+            End If
         End If
     End Sub
 

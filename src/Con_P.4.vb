@@ -210,6 +210,7 @@ Partial Public Class Con_P
             spessore.Text = ""
             spessore.Focus()
             inuller = 0
+            If mycmd = "S" Then mycmd = "noS"
         End If
     End Sub
 
@@ -251,6 +252,7 @@ Partial Public Class Con_P
             pspessore.Text = ""
             pspessore.Focus()
             inuller = 0
+            If mycmd = "S" Then mycmd = "noS"
         End If
     End Sub
 

@@ -1390,17 +1390,16 @@ Module ModuleDB
             minl = myobjreader.GetValue(2)
             maxl = myobjreader.GetValue(3)
             ' Any limit still at zero means the key ranges have not been set. The method shows a
-            ' message and leaves here without assigning myid, so callers keep whatever myid held
-            ' before.
+            ' message and leaves here with myid at -999.
             If minh = 0 Or maxh = 0 Or minl = 0 Or maxl = 0 Then
                 MsgBox("I limiti di chiave non sono stati impostati, fare prima l'operazione di amministrazione", vbOKOnly)
-                idhole = -999
+                myid = -999
                 Exit Sub
             End If
         Else
             MsgBox("Errore nella lettura dei Limiti di chiave", vbOKOnly)
-            ' A failed read of Limiti also leaves before myid is assigned.
-            idhole = -999
+            ' A failed read of Limiti also leaves with myid at -999.
+            myid = -999
             Exit Sub
         End If
         If tiposito = "P" Then

@@ -1956,4 +1956,13 @@ Public Class stampa_pdf
         End If
     End Sub
 
+    ''' <summary>
+    ''' The print reads lv2's selected item, so the button is enabled only while one is selected.
+    ''' </summary>
+    Private Sub lv2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lv2.SelectedIndexChanged
+        If inuller = 0 Then
+            Button1.Enabled = lv2.SelectedItems.Count > 0
+        End If
+    End Sub
+
 End Class

@@ -4,6 +4,7 @@ Public Class LinearSiteTests
     Public Sub ChoosingShowsEachLevelWithItsDescriptions()
         Dim m = StartMain()
         SeedSurvey()
+        Exec("INSERT INTO Parametri_Lineari (pkey_indln, pkey_parln, tipo_parln, id_parln, valore) VALUES (1, 2, 'VS', '037006L1SR1VS2', '300')")
         OpenScreen(m.Blineari, Sub(f)
                                    Dim l = DirectCast(f, Con_L)
                                    Assert.Equal(556, l.Height)
@@ -19,6 +20,11 @@ Public Class LinearSiteTests
                                    Assert.Equal("1500", l.valore.Text)
                                    Assert.Equal("m/s", l.umis.Text)
                                    Assert.Equal("Alta", l.CBattmis.Text)
+                                   Pick(l.LBpara, "037006L1SR1VS2")
+                                   l.note_sito.Focus()
+                                   l.TSB_agg3.PerformClick()
+                                   l.TSB_anu3.PerformClick()
+                                   Assert.Equal("037006L1SR1VS2", l.id_parpu.Text)
                                End Sub)
     End Sub
 
@@ -85,13 +91,16 @@ Public Class LinearSiteTests
                                    Assert.Equal("12" & sepsys & "5", l.pspessore.Text)
                                    l.TSB_save3.PerformClick()
                                    Assert.Equal("Parametro salvato correttamente", l.TSS_p.Text)
+                                   l.pprof_top.Focus()
+                                   l.pprof_top.Text = "20"
+                                   Assert.Equal({"La profondità del top deve essere minore del bottom", "Il parametro è stato modificato, salvi le modifiche?"}, Answering(False, Sub() l.TSB_save3.PerformClick()))
                                    l.TSB_agg3.PerformClick()
                                    l.TSB_anu3.PerformClick()
                                    l.TSB_agg2.PerformClick()
                                    l.TSB_anu2.PerformClick()
                                End Sub)
         Assert.Equal("1|1|GL|SR|037006L1SR1", Scalar("SELECT group_concat(pkey_sln || '|' || pkey_indln || '|' || classe_ind || '|' || tipo_ind || '|' || id_indln) FROM Indagini_Lineari"))
-        Assert.Equal("1|1|VS|037006L1SR1VS1|800|12.5", Scalar("SELECT group_concat(pkey_indln || '|' || pkey_parln || '|' || tipo_parln || '|' || id_parln || '|' || valore || '|' || spessore) FROM Parametri_Lineari"))
+        Assert.Equal("1|1|VS|037006L1SR1VS1|800|0.0|12.5", Scalar("SELECT group_concat(pkey_indln || '|' || pkey_parln || '|' || tipo_parln || '|' || id_parln || '|' || valore || '|' || prof_top || '|' || spessore) FROM Parametri_Lineari"))
     End Sub
 
     <Fact>

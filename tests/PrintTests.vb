@@ -112,6 +112,9 @@ Public Class PrintTests
         OpenScreen(m.Bstampe, Sub(f)
                                   Dim s = DirectCast(f, stampa_pdf)
                                   s.rb1.Checked = True
+                                  s.lv2.Items(0).Selected = False
+                                  Assert.False(s.Button1.Enabled)
+                                  s.lv2.Items(0).Selected = True
                                   s.Button1.PerformClick()
                                   s.rb3.Checked = True
                                   s.Button1.PerformClick()

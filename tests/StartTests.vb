@@ -22,6 +22,10 @@ Public Class StartTests
         Dim said = Answering(True, Sub() controlla_maxid("L"))
         Assert.Equal(-999, myid)
         Assert.Contains("Superato il limite massimo", said.Single())
+        myid = 7
+        Exec("UPDATE Limiti SET minp = 0")
+        Assert.Contains("I limiti di chiave non sono stati impostati", Answering(True, Sub() controlla_maxid("P")).Single())
+        Assert.Equal(-999, myid)
         m.Close()
     End Sub
 
