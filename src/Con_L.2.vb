@@ -284,7 +284,7 @@ Partial Public Class Con_L
                 Exit Sub
             End If
             ' The range is inclusive at both ends. Each Txt_Dub call parses the text again.
-            If Txt_Dub(coord_x.Text) < -200000 Or Txt_Dub(coord_x.Text) > 800000 Then
+            If Not IsNumeric(coord_x.Text) Or Txt_Dub(coord_x.Text) < -200000 Or Txt_Dub(coord_x.Text) > 800000 Then
                 MsgBox("Il valore deve essere tra -200000 e 800000", MsgBoxStyle.Exclamation)
                 ' inuller is held at 1 around Focus, so the enter handler does not replace memtxt
                 ' with the cleared text. A later leave still compares against the value from
@@ -336,7 +336,7 @@ Partial Public Class Con_L
                 Exit Sub
             End If
             ' Same range rule as coord_x.
-            If Txt_Dub(bcoord_x.Text) < -200000 Or Txt_Dub(bcoord_x.Text) > 800000 Then
+            If Not IsNumeric(bcoord_x.Text) Or Txt_Dub(bcoord_x.Text) < -200000 Or Txt_Dub(bcoord_x.Text) > 800000 Then
                 MsgBox("Il valore deve essere tra -200000 e 800000", MsgBoxStyle.Exclamation)
                 inuller = 1
                 bcoord_x.Text = ""
@@ -398,7 +398,7 @@ Partial Public Class Con_L
                 Exit Sub
             End If
             ' The elevation must be between -20 and 4850, both ends included.
-            If Txt_Dub(quota_slm.Text) < -20 Or Txt_Dub(quota_slm.Text) > 4850 Then
+            If Not IsNumeric(quota_slm.Text) Or Txt_Dub(quota_slm.Text) < -20 Or Txt_Dub(quota_slm.Text) > 4850 Then
                 MsgBox("Il valore deve essere tra -20 e 4850", MsgBoxStyle.Exclamation)
                 inuller = 1
                 quota_slm.Text = ""
@@ -421,7 +421,7 @@ Partial Public Class Con_L
             If bquota_slm.Text = "" Then
                 Exit Sub
             End If
-            If Txt_Dub(bquota_slm.Text) < -20 Or Txt_Dub(bquota_slm.Text) > 4850 Then
+            If Not IsNumeric(bquota_slm.Text) Or Txt_Dub(bquota_slm.Text) < -20 Or Txt_Dub(bquota_slm.Text) > 4850 Then
                 MsgBox("Il valore deve essere tra -20 e 4850", MsgBoxStyle.Exclamation)
                 inuller = 1
                 bquota_slm.Text = ""

@@ -264,7 +264,8 @@ Partial Public Class Con_P
         memtxt = coord_x.Text
     End Sub
     ''' <summary>
-    ''' Empty is accepted. A non-empty value outside the range is cleared and focus is returned.
+    ''' Empty is accepted. A non-empty value that is not a number or is outside the range is
+    ''' cleared and focus is returned.
     ''' </summary>
     Private Sub coord_x_leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles coord_x.Leave
         If inuller = 0 Then
@@ -276,7 +277,7 @@ Partial Public Class Con_P
             If coord_x.Text = "" Then
                 Exit Sub
             End If
-            If Txt_Dub(coord_x.Text) < -200000 Or Txt_Dub(coord_x.Text) > 800000 Then
+            If Not IsNumeric(coord_x.Text) Or Txt_Dub(coord_x.Text) < -200000 Or Txt_Dub(coord_x.Text) > 800000 Then
                 MsgBox("Il valore deve essere tra -200000 e 800000", MsgBoxStyle.Exclamation)
                 ' inuller is raised around the clear and refocus so that focus moving back does
                 ' not fire this handler again.
@@ -344,7 +345,7 @@ Partial Public Class Con_P
                 Exit Sub
             End If
             ' Site elevation must lie from -20 to 4850, inclusive.
-            If Txt_Dub(quota_slm.Text) < -20 Or Txt_Dub(quota_slm.Text) > 4850 Then
+            If Not IsNumeric(quota_slm.Text) Or Txt_Dub(quota_slm.Text) < -20 Or Txt_Dub(quota_slm.Text) > 4850 Then
                 MsgBox("Il valore deve essere tra -20 e 4850", MsgBoxStyle.Exclamation)
                 inuller = 1
                 quota_slm.Text = ""
