@@ -462,7 +462,7 @@ Public Class stampa_pdf
             dap_s.Fill(ds_ps, "Parametri_puntuali")
         Finally
             If Not dap_s Is Nothing Then
-                CType(dap_s, IDisposable).Dispose()
+                dap_s.Dispose()
             End If
         End Try
         dtb02 = ds_ps.Tables("Parametri_puntuali")
@@ -501,7 +501,7 @@ Public Class stampa_pdf
                 End If
 
                 cb.SetFontAndSize(Font0, 8)
-                cb.ShowTextAligned(0, myst, f_p(i + 28).X + mylen, f_p(i + 28).Y - nr_block * my_block_height, 0)
+                cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, myst, f_p(i + 28).X + mylen, f_p(i + 28).Y - nr_block * my_block_height, 0)
             Next
             nr_block = nr_block + 1
             ' Six parameter blocks per page: at 72 points each, rows sit at y = 505, 433, 361,
@@ -588,7 +588,7 @@ Public Class stampa_pdf
                 dap_s.Fill(dset, "Indagini_Puntuali")
             Finally
                 If Not dap_s Is Nothing Then
-                    CType(dap_s, IDisposable).Dispose()
+                    dap_s.Dispose()
                 End If
             End Try
 
@@ -631,7 +631,7 @@ Public Class stampa_pdf
                         dap_s.Fill(dset1, "Parametri_puntuali")
                     Finally
                         If Not dap_s Is Nothing Then
-                            CType(dap_s, IDisposable).Dispose()
+                            dap_s.Dispose()
                         End If
                     End Try
                     dtb03 = dset1.Tables("Parametri_puntuali")
@@ -670,7 +670,7 @@ Public Class stampa_pdf
                             End If
 
                             cb.SetFontAndSize(Font0, 8)
-                            cb.ShowTextAligned(0, myst, f_p(i + 28).X + mylen, f_p(i + 28).Y - nr_block * my_block_height, 0)
+                            cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, myst, f_p(i + 28).X + mylen, f_p(i + 28).Y - nr_block * my_block_height, 0)
 
                         Next
 
@@ -780,7 +780,7 @@ Public Class stampa_pdf
             dap_s.Fill(ds_ps, "Parametri_puntuali")
         Finally
             If Not dap_s Is Nothing Then
-                CType(dap_s, IDisposable).Dispose()
+                dap_s.Dispose()
             End If
         End Try
         dtb02 = ds_ps.Tables("Parametri_puntuali")
@@ -816,7 +816,7 @@ Public Class stampa_pdf
 
 
                 cb.SetFontAndSize(Font0, 8)
-                cb.ShowTextAligned(0, myst, f_p(i + 24).X + mylen, f_p(i + 24).Y - nr_block * my_block_height, 0)
+                cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, myst, f_p(i + 24).X + mylen, f_p(i + 24).Y - nr_block * my_block_height, 0)
 
             Next
 
@@ -902,7 +902,7 @@ Public Class stampa_pdf
                 dap_s.Fill(dset, "Indagini_lineari")
             Finally
                 If Not dap_s Is Nothing Then
-                    CType(dap_s, IDisposable).Dispose()
+                    dap_s.Dispose()
                 End If
             End Try
 
@@ -944,7 +944,7 @@ Public Class stampa_pdf
                         dap_s1.Fill(dset1, "Parametri_lineari")
                     Finally
                         If Not dap_s1 Is Nothing Then
-                            CType(dap_s1, IDisposable).Dispose()
+                            dap_s1.Dispose()
                         End If
                     End Try
                     dtb03 = dset1.Tables("Parametri_lineari")
@@ -982,7 +982,7 @@ Public Class stampa_pdf
                             End If
 
                             cb.SetFontAndSize(Font0, 8)
-                            cb.ShowTextAligned(0, myst, f_p(i + 24).X + mylen, f_p(i + 24).Y - nr_block * my_block_height, 0)
+                            cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, myst, f_p(i + 24).X + mylen, f_p(i + 24).Y - nr_block * my_block_height, 0)
 
                         Next
 
@@ -1077,7 +1077,7 @@ Public Class stampa_pdf
             dap_s.Fill(ds_ps, "Parametri_puntuali")
         Finally
             If Not dap_s Is Nothing Then
-                CType(dap_s, IDisposable).Dispose()
+                dap_s.Dispose()
             End If
         End Try
         dtb02 = ds_ps.Tables("Parametri_puntuali")
@@ -1104,7 +1104,7 @@ Public Class stampa_pdf
 
             ' Column 1 of the parameter row, converted to Integer, is the key used to fetch its
             ' curve rows.
-            Dim paid As Integer = myor_p.GetValue(1)
+            Dim parid As Integer = myor_p.GetValue(1)
 
             ' Every parameter starts on a new page.
             ch_page = 0
@@ -1112,7 +1112,7 @@ Public Class stampa_pdf
             Dim mycom2 As String
             mycom2 = "SELECT * from Curve where pkey_parpu = ?"
             cmd = New OleDb.OleDbCommand(mycom2, myobjconn)
-            cmd.Parameters.AddWithValue("?", paid)
+            cmd.Parameters.AddWithValue("?", parid)
             myor_c = cmd.ExecuteReader
 
             nr_block = 0
@@ -1139,7 +1139,7 @@ Public Class stampa_pdf
                     End If
 
                     cb.SetFontAndSize(Font0, 8)
-                    cb.ShowTextAligned(0, myst, f_p(i + 28).X, f_p(i + 28).Y - nr_block * my_block_height, 0)
+                    cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, myst, f_p(i + 28).X, f_p(i + 28).Y - nr_block * my_block_height, 0)
 
                 Next
 
@@ -1184,40 +1184,40 @@ Public Class stampa_pdf
 
 
         sf01.SetDpi(600, 600)
-        sf01.ScalePercent(CSng(xpc))
-        sf01.SetAbsolutePosition(CSng(30), CSng(745))
+        sf01.ScalePercent(xpc)
+        sf01.SetAbsolutePosition(30, 745)
         sf01.Alignment = iTextSharp.text.Image.LEFT_ALIGN
 
         sf02 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "tsitop.gif"))
-        sf02.ScalePercent(CSng(xpc))
+        sf02.ScalePercent(xpc)
         sf02.SetDpi(300, 300)
-        sf02.SetAbsolutePosition(CSng(30), CSng(643))
+        sf02.SetAbsolutePosition(30, 643)
         sf02.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf03 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "tindpu.gif"))
-        sf03.ScalePercent(CSng(xpc))
+        sf03.ScalePercent(xpc)
         sf03.SetDpi(300, 300)
-        sf03.SetAbsolutePosition(CSng(30), CSng(529))
+        sf03.SetAbsolutePosition(30, 529)
         sf03.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf04 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "tparpu.gif"))
-        sf04.ScalePercent(CSng(xpc))
+        sf04.ScalePercent(xpc)
         sf04.SetDpi(300, 300)
-        sf04.SetAbsolutePosition(CSng(30), CSng(443))
+        sf04.SetAbsolutePosition(30, 443)
         sf04.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf05 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "parpu.gif"))
 
-        sf05.ScalePercent(CSng(xpc))
+        sf05.ScalePercent(xpc)
         sf05.SetDpi(300, 300)
         ' sf05 gets no position here. page_ip sets it once per row before each Add.
         sf05.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf06 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "piede_sit.gif"))
 
-        sf06.ScalePercent(CSng(xpc))
+        sf06.ScalePercent(xpc)
         sf06.SetDpi(300, 300)
-        sf06.SetAbsolutePosition(CSng(30), CSng(30))
+        sf06.SetAbsolutePosition(30, 30)
         sf06.Alignment = iTextSharp.text.Image.UNDERLYING
 
     End Sub
@@ -1230,39 +1230,39 @@ Public Class stampa_pdf
         Dim xpc As Decimal = ((doc.PageSize.Width - 60) / sf01.Width) * 100.0
 
         sf01.SetDpi(300, 300)
-        sf01.ScalePercent(CSng(xpc))
-        sf01.SetAbsolutePosition(CSng(30), CSng(745))
+        sf01.ScalePercent(xpc)
+        sf01.SetAbsolutePosition(30, 745)
         sf01.Alignment = iTextSharp.text.Image.LEFT_ALIGN
 
         sf02 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "tsitol.gif"))
-        sf02.ScalePercent(CSng(xpc))
+        sf02.ScalePercent(xpc)
         sf02.SetDpi(300, 300)
-        sf02.SetAbsolutePosition(CSng(30), CSng(644))
+        sf02.SetAbsolutePosition(30, 644)
         sf02.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf03 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "tindln.gif"))
-        sf03.ScalePercent(CSng(xpc))
+        sf03.ScalePercent(xpc)
         sf03.SetDpi(300, 300)
-        sf03.SetAbsolutePosition(CSng(30), CSng(557))
+        sf03.SetAbsolutePosition(30, 557)
         sf03.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf04 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "tparln.gif"))
-        sf04.ScalePercent(CSng(xpc))
+        sf04.ScalePercent(xpc)
         sf04.SetDpi(300, 300)
-        sf04.SetAbsolutePosition(CSng(30), CSng(470))
+        sf04.SetAbsolutePosition(30, 470)
         sf04.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf05 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "parln.gif"))
-        sf05.ScalePercent(CSng(xpc))
+        sf05.ScalePercent(xpc)
         sf05.SetDpi(300, 300)
         ' sf05 gets no position here. page_il sets it once per row before each Add.
         sf05.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf06 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "piede_sit.gif"))
 
-        sf06.ScalePercent(CSng(xpc))
+        sf06.ScalePercent(xpc)
         sf06.SetDpi(300, 300)
-        sf06.SetAbsolutePosition(CSng(30), CSng(30))
+        sf06.SetAbsolutePosition(30, 30)
         sf06.Alignment = iTextSharp.text.Image.UNDERLYING
 
     End Sub
@@ -1275,40 +1275,40 @@ Public Class stampa_pdf
         Dim xpc As Decimal = ((doc.PageSize.Width - 60) / sf01.Width) * 100.0
 
         sf01.SetDpi(300, 300)
-        sf01.ScalePercent(CSng(xpc))
-        sf01.SetAbsolutePosition(CSng(30), CSng(745))
+        sf01.ScalePercent(xpc)
+        sf01.SetAbsolutePosition(30, 745)
         sf01.Alignment = iTextSharp.text.Image.LEFT_ALIGN
 
         sf02 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "tindpu.gif"))
-        sf02.ScalePercent(CSng(xpc))
+        sf02.ScalePercent(xpc)
         sf02.SetDpi(300, 300)
-        sf02.SetAbsolutePosition(CSng(30), CSng(630))
+        sf02.SetAbsolutePosition(30, 630)
         sf02.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf03 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "tparpu.gif"))
-        sf03.ScalePercent(CSng(xpc))
+        sf03.ScalePercent(xpc)
         sf03.SetDpi(300, 300)
-        sf03.SetAbsolutePosition(CSng(30), CSng(543))
+        sf03.SetAbsolutePosition(30, 543)
         sf03.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf04 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "tcurve.gif"))
-        sf04.ScalePercent(CSng(xpc))
+        sf04.ScalePercent(xpc)
         sf04.SetDpi(300, 300)
-        sf04.SetAbsolutePosition(CSng(30), CSng(484))
+        sf04.SetAbsolutePosition(30, 484)
         sf04.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf05 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "curve.gif"))
 
-        sf05.ScalePercent(CSng(xpc))
+        sf05.ScalePercent(xpc)
         sf05.SetDpi(300, 300)
         ' sf05 gets no position here. page_pp sets it once per row before each Add.
         sf05.Alignment = iTextSharp.text.Image.UNDERLYING
 
         sf06 = iTextSharp.text.Image.GetInstance(Path.Combine(mypath, "piede_ind.gif"))
 
-        sf06.ScalePercent(CSng(xpc))
+        sf06.ScalePercent(xpc)
         sf06.SetDpi(300, 300)
-        sf06.SetAbsolutePosition(CSng(30), CSng(30))
+        sf06.SetAbsolutePosition(30, 30)
         sf06.Alignment = iTextSharp.text.Image.UNDERLYING
 
     End Sub
@@ -1318,7 +1318,7 @@ Public Class stampa_pdf
     ''' footer, the site and investigation fields, and the page number. It leaves a text block open
     ''' for the caller's parameter rows.
     ''' </summary>
-    Private Sub page_ip(ByVal doc As iTextSharp.text.Document, ByVal mystr As iTextSharp.text.pdf.PdfContentByte)
+    Private Sub page_ip(ByVal doc As iTextSharp.text.Document, ByVal cb As iTextSharp.text.pdf.PdfContentByte)
 
         '=============================================
         ' SCRIVO SULL INTESTAZIONE
@@ -1336,12 +1336,12 @@ Public Class stampa_pdf
         ' page has to be closed on that page. The first call (nr_page = 1) has no open block, so
         ' it only opens one. The block opened below stays open until the next page_ip call or the
         ' caller's final cb.EndText.
-        If nr_page > 1 Then mystr.EndText()
+        If nr_page > 1 Then cb.EndText()
         If nr_page > 1 Then doc.NewPage()
 
 
         ' Setto il primo testo sul documento
-        mystr.BeginText()
+        cb.BeginText()
 
         ' Every new page restarts the block counter, so the caller's next record is drawn in the
         ' first row of this page.
@@ -1357,7 +1357,7 @@ Public Class stampa_pdf
 
             ' Five row images stacked 72 points apart (my_block_height from set_local): y = 371,
             ' 299, 227, 155, 83.
-            sf05.SetAbsolutePosition(CSng(30), CSng(371 - i * my_block_height))
+            sf05.SetAbsolutePosition(30, 371 - i * my_block_height)
             doc.Add(sf05)
 
         Next i
@@ -1365,20 +1365,20 @@ Public Class stampa_pdf
         doc.Add(sf06)
 
         'Istituto
-        mystr.SetFontAndSize(Font0, 8)
+        cb.SetFontAndSize(Font0, 8)
         ' Footer fields: slot 3 is a site column, slot 16 an investigation column.
-        mystr.ShowTextAligned(0, f_val(3), 115, 36, 0)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(3), 115, 36, 0)
 
 
         ' Scrivo il nome del sito
-        mystr.SetFontAndSize(Font0, 8)
-        mystr.ShowTextAligned(0, f_val(16), 292, 36, 0)
+        cb.SetFontAndSize(Font0, 8)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(16), 292, 36, 0)
 
 
-        mystr.SetFontAndSize(Font0, 7)
+        cb.SetFontAndSize(Font0, 7)
         ' Right-aligned at 31 points from the right edge (564 on A4). Str puts a leading space
         ' before positive numbers, so the text reads "Pagina  1".
-        mystr.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, "Pagina " & Str(nr_page), doc.PageSize.Width - 31, 36, 0)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, "Pagina " & Str(nr_page), doc.PageSize.Width - 31, 36, 0)
 
         Dim mylen As Decimal
 
@@ -1390,8 +1390,8 @@ Public Class stampa_pdf
                 mylen = 3
             End If
 
-            mystr.SetFontAndSize(Font0, 8)
-            mystr.ShowTextAligned(0, f_val(i), f_p(i).X + mylen, f_p(i).Y, 0)
+            cb.SetFontAndSize(Font0, 8)
+            cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(i), f_p(i).X + mylen, f_p(i).Y, 0)
 
         Next
 
@@ -1404,8 +1404,8 @@ Public Class stampa_pdf
             End If
 
 
-            mystr.SetFontAndSize(Font0, 8)
-            mystr.ShowTextAligned(0, f_val(i), f_p(i).X + mylen, f_p(i).Y, 0)
+            cb.SetFontAndSize(Font0, 8)
+            cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(i), f_p(i).X + mylen, f_p(i).Y, 0)
 
         Next
 
@@ -1419,7 +1419,7 @@ Public Class stampa_pdf
     ''' Starts a page of the curve form. Unlike page_ip it leaves ch_page unchanged, so the caller
     ''' sets it.
     ''' </summary>
-    Private Sub page_pp(ByVal doc As iTextSharp.text.Document, ByVal mystr As iTextSharp.text.pdf.PdfContentByte)
+    Private Sub page_pp(ByVal doc As iTextSharp.text.Document, ByVal cb As iTextSharp.text.pdf.PdfContentByte)
 
         '=============================================
         ' SCRIVO SULL INTESTAZIONE
@@ -1435,11 +1435,11 @@ Public Class stampa_pdf
 
         ' Same order as in page_ip. Close the previous page's text block, then start the new page,
         ' then reopen the text block.
-        If nr_page > 1 Then mystr.EndText()
+        If nr_page > 1 Then cb.EndText()
         If nr_page > 1 Then doc.NewPage()
 
         ' Setto il primo testo sul documento
-        mystr.BeginText()
+        cb.BeginText()
 
         nr_block = 0
 
@@ -1453,7 +1453,7 @@ Public Class stampa_pdf
 
 
             ' Nine row images stacked 47 points apart: y = 437, 390, ... 61 for i = 8.
-            sf05.SetAbsolutePosition(CSng(30), CSng(437 - i * my_block_height))
+            sf05.SetAbsolutePosition(30, 437 - i * my_block_height)
             doc.Add(sf05)
 
         Next i
@@ -1461,18 +1461,18 @@ Public Class stampa_pdf
         doc.Add(sf06)
 
         'Istituto
-        mystr.SetFontAndSize(Font0, 8)
-        mystr.ShowTextAligned(0, f_val(3), 115, 36, 0)
+        cb.SetFontAndSize(Font0, 8)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(3), 115, 36, 0)
 
 
         ' Scrivo il nome del sito
-        mystr.SetFontAndSize(Font0, 8)
+        cb.SetFontAndSize(Font0, 8)
         ' Slot 17 here is parameter column 3, because the curve layout puts the parameter at
         ' 15..27.
-        mystr.ShowTextAligned(0, f_val(17), 292, 36, 0)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(17), 292, 36, 0)
 
-        mystr.SetFontAndSize(Font0, 7)
-        mystr.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, "Pagina " & Str(nr_page), doc.PageSize.Width - 31, 36, 0)
+        cb.SetFontAndSize(Font0, 7)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, "Pagina " & Str(nr_page), doc.PageSize.Width - 31, 36, 0)
 
         Dim mylen As Decimal
 
@@ -1483,8 +1483,8 @@ Public Class stampa_pdf
                 mylen = 5
             End If
 
-            mystr.SetFontAndSize(Font0, 8)
-            mystr.ShowTextAligned(0, f_val(i), f_p(i).X + mylen, f_p(i).Y, 0)
+            cb.SetFontAndSize(Font0, 8)
+            cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(i), f_p(i).X + mylen, f_p(i).Y, 0)
 
         Next
 
@@ -1492,8 +1492,8 @@ Public Class stampa_pdf
         For i = 15 To 27
 
 
-            mystr.SetFontAndSize(Font0, 8)
-            mystr.ShowTextAligned(0, f_val(i), f_p(i).X, f_p(i).Y, 0)
+            cb.SetFontAndSize(Font0, 8)
+            cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(i), f_p(i).X, f_p(i).Y, 0)
 
         Next
 
@@ -1503,7 +1503,7 @@ Public Class stampa_pdf
     ''' Starts a page of the linear form, with the same steps as page_ip and slot ranges 0..13 and
     ''' 14..23.
     ''' </summary>
-    Private Sub page_il(ByVal doc As iTextSharp.text.Document, ByVal mystr As iTextSharp.text.pdf.PdfContentByte)
+    Private Sub page_il(ByVal doc As iTextSharp.text.Document, ByVal cb As iTextSharp.text.pdf.PdfContentByte)
 
         '=============================================
         ' SCRIVO SULL INTESTAZIONE
@@ -1519,12 +1519,12 @@ Public Class stampa_pdf
 
         ' Same order as in page_ip. Close the previous page's text block, then start the new page,
         ' then reopen the text block.
-        If nr_page > 1 Then mystr.EndText()
+        If nr_page > 1 Then cb.EndText()
         If nr_page > 1 Then doc.NewPage()
 
 
         ' Setto il primo testo sul documento
-        mystr.BeginText()
+        cb.BeginText()
 
         nr_block = 0
 
@@ -1537,7 +1537,7 @@ Public Class stampa_pdf
         For i = 0 To 4
 
             ' Five row images stacked 72 points apart: y = 400, 328, 256, 184, 112.
-            sf05.SetAbsolutePosition(CSng(30), CSng(400 - i * my_block_height))
+            sf05.SetAbsolutePosition(30, 400 - i * my_block_height)
             doc.Add(sf05)
 
         Next i
@@ -1545,19 +1545,19 @@ Public Class stampa_pdf
         doc.Add(sf06)
 
         'Istituto
-        mystr.SetFontAndSize(Font0, 8)
+        cb.SetFontAndSize(Font0, 8)
         ' Footer x positions differ slightly from the point form (113 and 287 instead of 115 and
         ' 292) to match the linear footer image.
-        mystr.ShowTextAligned(0, f_val(3), 113, 36, 0)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(3), 113, 36, 0)
 
 
         ' Scrivo il nome del sito
-        mystr.SetFontAndSize(Font0, 8)
-        mystr.ShowTextAligned(0, f_val(17), 287, 36, 0)
+        cb.SetFontAndSize(Font0, 8)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(17), 287, 36, 0)
 
 
-        mystr.SetFontAndSize(Font0, 7)
-        mystr.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, "Pagina " & Str(nr_page), doc.PageSize.Width - 31, 36, 0)
+        cb.SetFontAndSize(Font0, 7)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, "Pagina " & Str(nr_page), doc.PageSize.Width - 31, 36, 0)
 
         Dim mylen As Decimal
 
@@ -1568,8 +1568,8 @@ Public Class stampa_pdf
                 mylen = 3
             End If
 
-            mystr.SetFontAndSize(Font0, 8)
-            mystr.ShowTextAligned(0, f_val(i), f_p(i).X + mylen, f_p(i).Y, 0)
+            cb.SetFontAndSize(Font0, 8)
+            cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(i), f_p(i).X + mylen, f_p(i).Y, 0)
 
         Next
 
@@ -1582,8 +1582,8 @@ Public Class stampa_pdf
             End If
 
 
-            mystr.SetFontAndSize(Font0, 8)
-            mystr.ShowTextAligned(0, f_val(i), f_p(i).X + mylen, f_p(i).Y, 0)
+            cb.SetFontAndSize(Font0, 8)
+            cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, f_val(i), f_p(i).X + mylen, f_p(i).Y, 0)
 
         Next
 
