@@ -199,9 +199,7 @@ Partial Public Class Con_L
                     Case 3
                         set_para()
                         bs_para.Position = myind
-                        Dim mynum As Int32
-                        mynum = bs_para.Count
-                        memstr = mynum.ToString
+                        memstr = bs_para.Count.ToString
                         set_parap_obj()
                         If bs_para.Count = 0 Then
                             Panel4.Enabled = False : TSB_del3.Enabled = False : TSB_save3.Enabled = False
@@ -245,22 +243,22 @@ Partial Public Class Con_L
     End Function
 
     Private Sub Bseldoc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bseldoc.Click
-        Dim ploc As New System.Windows.Forms.OpenFileDialog
-        Dim mstr As String
-        Dim myind As Integer
-        ploc.Filter = "Tutti i files (*.*)|*.*"
+        Dim fileDlg As New System.Windows.Forms.OpenFileDialog
+        Dim myfil As String
+        Dim ind As Integer
+        fileDlg.Filter = "Tutti i files (*.*)|*.*"
 
-        ploc.FilterIndex = 1
-        ploc.InitialDirectory = "C:\"
-        If ploc.ShowDialog = Windows.Forms.DialogResult.OK Then
-            mstr = ploc.FileName
+        fileDlg.FilterIndex = 1
+        fileDlg.InitialDirectory = "C:\"
+        If fileDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+            myfil = fileDlg.FileName
             ' Drops everything up to the last backslash, so only the file name is kept. For
             ' example, "C:\doc\rel.pdf" gives "rel.pdf", and the folder is lost.
-            While InStr(mstr, "\") > 0
-                myind = InStr(mstr, "\")
-                mstr = Mid(mstr, myind + 1, Len(mstr) - myind)
+            While InStr(myfil, "\") > 0
+                ind = InStr(myfil, "\")
+                myfil = Mid(myfil, ind + 1, Len(myfil) - ind)
             End While
-            doc_ind.Text = mstr
+            doc_ind.Text = myfil
             ' Picking a file counts as an edit, so leaving the panel will ask to save.
             mych = 1
         End If
@@ -498,16 +496,16 @@ Partial Public Class Con_L
         End If
     End Sub
     Private Sub pprof_top_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pprof_top.Leave
-        ' ua marks a failed check. The field is then cleared and refocused after the inuller
+        ' errore marks a failed check. The field is then cleared and refocused after the inuller
         ' block, with inuller held at 1.
-        Dim ua As Integer = 0
+        Dim errore As Integer = 0
         If inuller = 0 Then
             If memtxt <> pprof_top.Text Then mych = 1
             Dim str As String = pprof_top.Text
             If IsNumeric(str) And str <> "" Then
                 If Txt_Dub(pprof_top.Text) < 0 Then
                     MsgBox("Il valore di profondità deve essere maggiore o uguale a zero")
-                    ua = 1
+                    errore = 1
                 Else
                     ' Thickness is worked out only when both depths are numeric. Top must be
                     ' strictly less than bottom, so equal depths are rejected. For example, top
@@ -517,13 +515,13 @@ Partial Public Class Con_L
                             pspessore.Text = toval(Dou_Txt(Txt_Dub(pprof_bot.Text) - Txt_Dub(pprof_top.Text)))
                         Else
                             MsgBox("La profondità del top deve essere minore del bottom")
-                            ua = 1
+                            errore = 1
                         End If
                     End If
                 End If
             Else
                 ' Non-numeric text gets a message and focus, but it is neither cleared nor flagged
-                ' with ua, so the text stays in the box.
+                ' with errore, so the text stays in the box.
                 If str <> "" Then
                     MsgBox("Sono ammessi solo valori numerici!", MsgBoxStyle.Exclamation)
                     pprof_top.Focus()
@@ -533,7 +531,7 @@ Partial Public Class Con_L
             pprof_top.Text = toval(pprof_top.Text)
 
         End If
-        If ua = 1 Then
+        If errore = 1 Then
             inuller = 1
             pprof_top.Text = ""
             pprof_top.Focus()
@@ -554,14 +552,14 @@ Partial Public Class Con_L
     ''' whichever depth was edited last.
     ''' </summary>
     Private Sub pprof_bot_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pprof_bot.Leave
-        Dim ua As Integer = 0
+        Dim errore As Integer = 0
         If inuller = 0 Then
             Dim str As String = pprof_bot.Text
             If memtxt <> pprof_bot.Text Then mych = 1
             If IsNumeric(str) And str <> "" Then
                 If Txt_Dub(pprof_bot.Text) < 0 Then
                     MsgBox("Il valore di profondità deve essere maggiore o uguale a zero")
-                    ua = 1
+                    errore = 1
                 Else
                     If pprof_top.Text <> "" And IsNumeric(pprof_top.Text) Then
                         If Txt_Dub(pprof_top.Text) < Txt_Dub(pprof_bot.Text) Then
@@ -571,7 +569,7 @@ Partial Public Class Con_L
 
                         Else
                             MsgBox("La profondità del bottom deve essere maggiore del top")
-                            ua = 1
+                            errore = 1
                         End If
                     End If
 
@@ -587,7 +585,7 @@ Partial Public Class Con_L
             End If
             pprof_bot.Text = toval(pprof_bot.Text)
         End If
-        If ua = 1 Then
+        If errore = 1 Then
             inuller = 1
             pprof_bot.Text = ""
             pprof_bot.Focus()

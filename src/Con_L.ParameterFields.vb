@@ -82,12 +82,12 @@ Partial Public Class Con_L
 
     Private Sub pspessore_Leave(sender As Object, e As System.EventArgs) Handles pspessore.Leave
         Dim depthBot As Decimal
-        Dim errFlag As Integer
+        Dim errore As Integer
 
         Dim psp As String
 
         psp = pspessore.Text
-        errFlag = 0
+        errore = 0
 
         If inuller = 0 Then
 
@@ -104,13 +104,13 @@ Partial Public Class Con_L
                     depthBot = Txt_Dub(psp) + Txt_Dub(pprof_top.Text)
                     If depthBot < 0 Then
                         MsgBox("Il valore di profondità deve essere maggiore o uguale a zero")
-                        errFlag = 1
+                        errore = 1
                     Else
                         ' This is reached when the thickness is zero or negative, since bottom
                         ' would not exceed top.
                         If depthBot <= Txt_Dub(pprof_top.Text) Then
                             MsgBox("La profondità del bottom deve essere maggiore del top")
-                            errFlag = 1
+                            errore = 1
                         Else
                             pprof_bot.Text = toval(Dou_Txt(depthBot))
                         End If
@@ -127,7 +127,7 @@ Partial Public Class Con_L
 
         ' Runs outside the inuller check so a failed depth clears the thickness after it has been
         ' formatted.
-        If errFlag = 1 Then
+        If errore = 1 Then
             inuller = 1
             pspessore.Text = ""
             pspessore.Focus()

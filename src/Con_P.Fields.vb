@@ -89,8 +89,6 @@ Partial Public Class Con_P
     End Sub
     Private Sub Lascia_pan()
         Dim mess As String
-        Dim ua As Integer
-        Dim a As Integer
 
         ' With mycmd "S" the panel is left without asking, and mych keeps its value.
         If mycmd = "S" Then
@@ -162,8 +160,7 @@ Partial Public Class Con_P
                     Case 3
                         set_para()
                         bs_para.Position = myind
-                        ua = bs_para.Count
-                        mess = ua.ToString
+                        mess = bs_para.Count.ToString
                         set_parap_obj()
                         If bs_para.Count = 0 Then
                             Panel4.Enabled = False
@@ -193,13 +190,13 @@ Partial Public Class Con_P
     Public Function Txt_Dub(ByVal orival As String) As Double
 
         Dim myval As String
-        Dim a As Integer
+        Dim pt As Integer
 
         myval = orival
         ' Only the first comma is replaced, so "1,2,3" becomes "1.2,3" and reads as 1.2.
-        a = InStr(myval, ",")
-        If a > 0 Then
-            myval = Mid(myval, 1, a - 1) & "." & Mid(myval, a + 1, Len(myval) - a)
+        pt = InStr(myval, ",")
+        If pt > 0 Then
+            myval = Mid(myval, 1, pt - 1) & "." & Mid(myval, pt + 1, Len(myval) - pt)
         End If
         ' Val ignores the current culture, reads a dot as the decimal point, stops at the first
         ' character it cannot read, and gives 0 for empty or non-numeric text.
@@ -214,12 +211,12 @@ Partial Public Class Con_P
     Public Function Dou_Txt(ByVal orival As Double) As String
 
         Dim myval As String
-        Dim a As Integer
+        Dim pt As Integer
 
         myval = Val(orival)
-        a = InStr(myval, ".")
-        If a > 0 Then
-            myval = Mid(myval, 1, a - 1) & "," & Mid(myval, a + 1, Len(myval) - a)
+        pt = InStr(myval, ".")
+        If pt > 0 Then
+            myval = Mid(myval, 1, pt - 1) & "," & Mid(myval, pt + 1, Len(myval) - pt)
         End If
         Dou_Txt = myval
 
@@ -414,9 +411,9 @@ Partial Public Class Con_P
             If memtxt <> prof_top.Text Then
                 mych = 1
             End If
-            Dim dum As String = prof_top.Text
+            Dim str As String = prof_top.Text
             ' IsNumeric follows the current culture, while Txt_Dub handles either separator.
-            If (IsNumeric(dum) = True And dum <> "") Then
+            If (IsNumeric(str) = True And str <> "") Then
                 If Txt_Dub(prof_top.Text) < 0 Then
                     MsgBox("Il valore di profondità deve essere maggiore o uguale a zero")
                     errore = 1
@@ -435,7 +432,7 @@ Partial Public Class Con_P
             Else
                 ' Non-numeric text is left in place and focus is returned. Unlike range errors, it
                 ' is not cleared.
-                If dum <> "" Then
+                If str <> "" Then
                     MsgBox("Sono ammessi solo valori numerici!", MsgBoxStyle.Exclamation)
                     prof_top.Focus()
                     If mycmd = "S" Then
@@ -470,8 +467,8 @@ Partial Public Class Con_P
             If memtxt <> prof_bot.Text Then
                 mych = 1
             End If
-            Dim dum As String = prof_bot.Text
-            If IsNumeric(dum) = True And dum <> "" Then
+            Dim str As String = prof_bot.Text
+            If IsNumeric(str) = True And str <> "" Then
                 If Txt_Dub(prof_bot.Text) < 0 Then
                     MsgBox("Il valore di profondità deve essere maggiore o uguale a zero")
                     errore = 1
@@ -485,7 +482,7 @@ Partial Public Class Con_P
                     End If
                 End If
             Else
-                If dum <> "" Then
+                If str <> "" Then
                     MsgBox("Sono ammessi solo valori numerici!", MsgBoxStyle.Exclamation)
                     prof_bot.Focus()
                     If mycmd = "S" Then
@@ -518,8 +515,8 @@ Partial Public Class Con_P
             If memtxt <> quota_slm_top.Text Then
                 mych = 1
             End If
-            Dim dum As String = quota_slm_top.Text
-            If IsNumeric(dum) = True And dum <> "" Then
+            Dim str As String = quota_slm_top.Text
+            If IsNumeric(str) = True And str <> "" Then
                 ' The bottom is only checked for being non-empty. Non-numeric bottom text reads as
                 ' 0 through Val.
                 If quota_slm_bot.Text <> "" And Txt_Dub(quota_slm_top.Text) <= Txt_Dub(quota_slm_bot.Text) Then
@@ -546,7 +543,7 @@ Partial Public Class Con_P
                     Exit Sub
                 End If
             Else
-                If dum <> "" Then
+                If str <> "" Then
                     MsgBox("Sono ammessi solo valori numerici!", MsgBoxStyle.Exclamation)
                     quota_slm_top.Focus()
                     If mycmd = "S" Then
@@ -570,8 +567,8 @@ Partial Public Class Con_P
             If memtxt <> quota_slm_bot.Text Then
                 mych = 1
             End If
-            Dim dum As String = quota_slm_bot.Text
-            If IsNumeric(dum) = True And dum <> "" Then
+            Dim str As String = quota_slm_bot.Text
+            If IsNumeric(str) = True And str <> "" Then
                 If quota_slm_top.Text <> "" And Txt_Dub(quota_slm_top.Text) <= Txt_Dub(quota_slm_bot.Text) Then
 
                     MsgBox("La quota del BOTTOM deve essere minore della quota del TOP")
@@ -593,7 +590,7 @@ Partial Public Class Con_P
                     Exit Sub
                 End If
             Else
-                If dum <> "" Then
+                If str <> "" Then
                     MsgBox("Sono ammessi solo valori numerici!", MsgBoxStyle.Exclamation)
                     quota_slm_bot.Focus()
                     If mycmd = "S" Then
@@ -628,8 +625,8 @@ Partial Public Class Con_P
             If memtxt <> pprof_top.Text Then
                 mych = 1
             End If
-            Dim dum As String = pprof_top.Text
-            If IsNumeric(dum) = True And dum <> "" Then
+            Dim str As String = pprof_top.Text
+            If IsNumeric(str) = True And str <> "" Then
                 If Txt_Dub(pprof_top.Text) < 0 Then
                     MsgBox("Il valore di profondità deve essere maggiore o uguale a zero")
                     errore = 1
@@ -653,7 +650,7 @@ Partial Public Class Con_P
 
                 End If
             Else
-                If dum <> "" Then
+                If str <> "" Then
                     MsgBox("Sono ammessi solo valori numerici!", MsgBoxStyle.Exclamation)
                     pprof_top.Focus()
                     If mycmd = "S" Then
@@ -683,11 +680,11 @@ Partial Public Class Con_P
     Private Sub pprof_bot_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pprof_bot.Leave
         Dim errore As Integer = 0
         If inuller = 0 Then
-            Dim dum As String = pprof_bot.Text
+            Dim str As String = pprof_bot.Text
             If memtxt <> pprof_bot.Text Then
                 mych = 1
             End If
-            If IsNumeric(dum) = True And dum <> "" Then
+            If IsNumeric(str) = True And str <> "" Then
                 If Txt_Dub(pprof_bot.Text) < 0 Then
                     MsgBox("Il valore di profondità deve essere maggiore o uguale a zero")
                     errore = 1
@@ -709,7 +706,7 @@ Partial Public Class Con_P
 
                 End If
             Else
-                If dum <> "" Then
+                If str <> "" Then
                     MsgBox("Sono ammessi solo valori numerici!", MsgBoxStyle.Exclamation)
                     pprof_bot.Focus()
                     If mycmd = "S" Then

@@ -9,10 +9,10 @@ Partial Public Class Con_P
         ' Clearing a field and calling Focus can raise Leave on other fields. Those handlers see
         ' inuller = 1 and skip validation and change tracking. It is reset to 0 right after.
         If inuller = 0 Then
-            Dim cb0 As String
+            Dim str As String
             If Not memtxt = pquota_slm_top.Text Then mych = 1
-            cb0 = pquota_slm_top.Text
-            If IsNumeric(cb0) And cb0 <> "" Then
+            str = pquota_slm_top.Text
+            If IsNumeric(str) And str <> "" Then
                 ' Top must be strictly above bottom, so equal values are rejected. The check is
                 ' skipped while bottom is empty.
                 If Not pquota_slm_bot.Text = "" And Txt_Dub(pquota_slm_top.Text) <= Txt_Dub(pquota_slm_bot.Text) Then
@@ -33,7 +33,7 @@ Partial Public Class Con_P
                 End If
             Else
                 ' Empty input is not an error. It falls through to toval like a valid number.
-                If Not cb0 = "" Then
+                If Not str = "" Then
                     MsgBox("Sono ammessi solo valori numerici!", MsgBoxStyle.Exclamation)
                     pquota_slm_top.Focus()
                     If mycmd = "S" Then mycmd = "noS"
@@ -49,10 +49,10 @@ Partial Public Class Con_P
 
     Private Sub pquota_slm_bot_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pquota_slm_bot.Leave
         If inuller = 0 Then
-            Dim cb0 As String
+            Dim str As String
             If Not memtxt = pquota_slm_bot.Text Then mych = 1
-            cb0 = pquota_slm_bot.Text
-            If IsNumeric(cb0) And cb0 <> "" Then
+            str = pquota_slm_bot.Text
+            If IsNumeric(str) And str <> "" Then
                 ' This is the same rule as in the top handler, so the pair stays ordered whichever
                 ' field is edited last.
                 If Not pquota_slm_top.Text = "" And Txt_Dub(pquota_slm_top.Text) <= Txt_Dub(pquota_slm_bot.Text) Then
@@ -71,7 +71,7 @@ Partial Public Class Con_P
                     Exit Sub
                 End If
             Else
-                If Not cb0 = "" Then
+                If Not str = "" Then
                     MsgBox("Sono ammessi solo valori numerici!", MsgBoxStyle.Exclamation)
                     pquota_slm_bot.Focus()
                     If mycmd = "S" Then mycmd = "noS"
@@ -102,10 +102,10 @@ Partial Public Class Con_P
                 ' Both ends are inclusive, so with bounds 0 and 100, 100 passes and 100.1 is
                 ' rejected.
                 If Not CBbounds.Text = "" Then
-                    Dim v1 As Double = Txt_Dub(CBbounds.Text)
-                    Dim v2 As Double = Txt_Dub(CStr(CBbounds.SelectedValue))
-                    Dim vl As Double = Txt_Dub(valore.Text)
-                    If vl < v1 Or vl > v2 Then
+                    Dim minVal As Double = Txt_Dub(CBbounds.Text)
+                    Dim maxVal As Double = Txt_Dub(CStr(CBbounds.SelectedValue))
+                    Dim inputVal As Double = Txt_Dub(valore.Text)
+                    If inputVal < minVal Or inputVal > maxVal Then
                         MsgBox("Il valore deve essere tra " & CBbounds.Text & " e " & CBbounds.SelectedValue, MsgBoxStyle.Exclamation)
                         inuller = 1
                         valore.Text = ""
@@ -172,28 +172,28 @@ Partial Public Class Con_P
     End Sub
 
     Private Sub spessore_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles spessore.Leave
-        Dim bs As String = spessore.Text
-        ' Rejections are collected in SV and handled after the inuller block, so the field is
+        Dim str As String = spessore.Text
+        ' Rejections are collected in errore and handled after the inuller block, so the field is
         ' cleared while inuller is 1.
-        Dim SV = 0
+        Dim errore = 0
         If inuller = 0 Then
             If Not memtxt = spessore.Text Then mych = 1
-            If bs = "" Then Exit Sub
+            If str = "" Then Exit Sub
             ' Bottom is recomputed only after an edit. mych is form-wide, so an earlier edit in
             ' any other field also lets this through.
-            If Not bs = "" And mych = 0 Then Exit Sub
-            If IsNumeric(bs) Then
+            If Not str = "" And mych = 0 Then Exit Sub
+            If IsNumeric(str) Then
                 If Not prof_top.Text = "" Then
                     ' Bottom depth is top plus thickness. For example, top 2.5 and thickness 1.5
                     ' give bottom 4.0.
-                    Dim prof As Decimal = Txt_Dub(bs) + Txt_Dub(prof_top.Text)
+                    Dim prof As Decimal = Txt_Dub(str) + Txt_Dub(prof_top.Text)
                     ' A negative sum is rejected, for example top 2 and thickness -3 give -1.
                     If prof < 0 Then
                         MsgBox("Il valore di profondità deve essere maggiore o uguale a zero")
-                        SV = 1
+                        errore = 1
                     ElseIf prof <= Txt_Dub(prof_top.Text) Then
                         MsgBox("La profondità del bottom deve essere maggiore del top")
-                        SV = 1
+                        errore = 1
                     Else
                         prof_bot.Text = toval(Dou_Txt(prof))
                     End If
@@ -205,7 +205,7 @@ Partial Public Class Con_P
             End If
             spessore.Text = toval(spessore.Text)
         End If
-        If SV = 1 Then
+        If errore = 1 Then
             inuller = 1
             spessore.Text = ""
             spessore.Focus()
@@ -219,23 +219,23 @@ Partial Public Class Con_P
     End Sub
 
     Private Sub pspessore_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pspessore.Leave
-        Dim bs As String = pspessore.Text
-        Dim SV = 0
+        Dim str As String = pspessore.Text
+        Dim errore = 0
         If inuller = 0 Then
             If Not memtxt = pspessore.Text Then mych = 1
-            If bs = "" Then Exit Sub
-            If Not bs = "" And mych = 0 Then Exit Sub
-            If IsNumeric(bs) Then
+            If str = "" Then Exit Sub
+            If Not str = "" And mych = 0 Then Exit Sub
+            If IsNumeric(str) Then
                 If Not pprof_top.Text = "" Then
                     ' This mirrors spessore_Leave for the second profile: pprof_bot = pprof_top +
                     ' pspessore, with the same rules.
-                    Dim prof As Decimal = Txt_Dub(bs) + Txt_Dub(pprof_top.Text)
+                    Dim prof As Decimal = Txt_Dub(str) + Txt_Dub(pprof_top.Text)
                     If prof < 0 Then
                         MsgBox("Il valore di profondità deve essere maggiore o uguale a zero")
-                        SV = 1
+                        errore = 1
                     ElseIf prof <= Txt_Dub(pprof_top.Text) Then
                         MsgBox("La profondità del bottom deve essere maggiore del top")
-                        SV = 1
+                        errore = 1
                     Else
                         pprof_bot.Text = toval(Dou_Txt(prof))
                     End If
@@ -247,7 +247,7 @@ Partial Public Class Con_P
             End If
             pspessore.Text = toval(pspessore.Text)
         End If
-        If SV = 1 Then
+        If errore = 1 Then
             inuller = 1
             pspessore.Text = ""
             pspessore.Focus()

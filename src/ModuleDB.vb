@@ -1378,20 +1378,20 @@ Module ModuleDB
     ''' in myid.
     ''' </summary>
     Public Sub controlla_maxid(ByVal tiposito As String)
-        Dim minh, maxh, minl, maxl As Integer
-        Dim idhole As Integer
+        Dim minp, maxp, minl, maxl As Integer
+        Dim newid As Integer
         Dim mysql As String
         mysql = "select minp,maxp,minl,maxl from Limiti;"
         If seleDB(mysql) Then
             ' Limiti is read as a single row; only its first row counts.
             myobjreader.Read()
-            minh = myobjreader.GetValue(0)
-            maxh = myobjreader.GetValue(1)
+            minp = myobjreader.GetValue(0)
+            maxp = myobjreader.GetValue(1)
             minl = myobjreader.GetValue(2)
             maxl = myobjreader.GetValue(3)
             ' Any limit still at zero means the key ranges have not been set. The method shows a
             ' message and leaves here with myid at -999.
-            If minh = 0 Or maxh = 0 Or minl = 0 Or maxl = 0 Then
+            If minp = 0 Or maxp = 0 Or minl = 0 Or maxl = 0 Then
                 MsgBox("I limiti di chiave non sono stati impostati, fare prima l'operazione di amministrazione", vbOKOnly)
                 myid = -999
                 Exit Sub
@@ -1406,28 +1406,28 @@ Module ModuleDB
             mysql = "select max(pkey_spu) from Sito_Puntuale"
             ' The lower limit is only the start value for an empty table. Once rows exist, the
             ' next key is MAX + 1, whatever minp or minl say.
-            idhole = minh
+            newid = minp
         ElseIf tiposito = "L" Then
             mysql = "select max(pkey_sln) from Sito_lineare"
-            idhole = minl
+            newid = minl
         End If
         If seleDB(mysql) Then
             myobjreader.Read()
             If myobjreader.HasRows AndAlso Not IsDBNull(myobjreader.GetValue(0)) Then
                 ' Example with limits 1000–1999: an empty table gives 1000, a MAX of 1500 gives
                 ' 1501, and a MAX of 1999 gives 2000, which the check below turns into -999.
-                idhole = myobjreader.GetValue(0) + 1
+                newid = myobjreader.GetValue(0) + 1
             End If
         End If
-        If (tiposito = "P") And (idhole > maxh) Then
+        If (tiposito = "P") And (newid > maxp) Then
             MsgBox("Superato il limite massimo del valore impostato per l'ID dei Siti Puntuali", vbOKOnly)
-            idhole = -999
-        ElseIf (tiposito = "L") And (idhole > maxl) Then
+            newid = -999
+        ElseIf (tiposito = "L") And (newid > maxl) Then
             MsgBox("Superato il limite massimo del valore impostato per l'ID dei Siti Lineari", vbOKOnly)
-            idhole = -999
+            newid = -999
         End If
         ' -999 marks "no key available", so callers must test myid for it before creating a site.
-        myid = idhole
+        myid = newid
     End Sub
     ''' <summary>
     ''' Counts the distinct parameter types allowed for the kind, class and type on the form,
@@ -1496,12 +1496,12 @@ Module ModuleDB
     ''' unchanged. With sepc "," and sepsys ".", "3,5" becomes "3.5" and "1,2,3" becomes "1.2,3".
     ''' </summary>
     Public Function toval(ByVal mystr As String) As String
-        Dim yy As Integer = 0
-        yy = InStr(mystr, sepc)
-        If yy > 0 Then
-            ' Mid from yy + 1 for Len - yy characters is everything after the separator. For
-            ' "3,5", yy is 2, so Mid("3,5", 3, 1) is "5".
-            Return Mid(mystr, 1, yy - 1) & sepsys & Mid(mystr, yy + 1, Len(mystr) - yy)
+        Dim pt As Integer = 0
+        pt = InStr(mystr, sepc)
+        If pt > 0 Then
+            ' Mid from pt + 1 for Len - pt characters is everything after the separator. For
+            ' "3,5", pt is 2, so Mid("3,5", 3, 1) is "5".
+            Return Mid(mystr, 1, pt - 1) & sepsys & Mid(mystr, pt + 1, Len(mystr) - pt)
         Else
             Return mystr
         End If
