@@ -1,8 +1,3 @@
-Imports System.Data.SqlClient
-Imports iTextSharp.text
-Imports iTextSharp.text.pdf
-Imports iTextSharp.text.html
-
 Partial Public Class Con_L
     Inherits System.Windows.Forms.Form
 
