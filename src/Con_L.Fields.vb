@@ -469,7 +469,7 @@ Partial Public Class Con_L
             memtxt = note_ind.Text
         End If
     End Sub
-    Private Sub note_ind_Textleave(ByVal sender As Object, ByVal e As System.EventArgs) Handles note_ind.Leave
+    Private Sub note_ind_leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles note_ind.Leave
         If inuller = 0 Then
             If memtxt <> note_ind.Text Then mych = 1
         End If

@@ -391,7 +391,7 @@ Partial Public Class Con_P
     Private Sub note_ind_enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles note_ind.Enter
         memtxt = note_ind.Text
     End Sub
-    Private Sub note_ind_Textleave(ByVal sender As Object, ByVal e As System.EventArgs) Handles note_ind.Leave
+    Private Sub note_ind_leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles note_ind.Leave
         If inuller = 0 And memtxt <> note_ind.Text Then
             mych = 1
         End If
